@@ -6,44 +6,10 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Public Class admin_powershellscripts_resets_viewscript_aspx
     Inherits Global.admin_powershellscripts_resets_viewscript
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared initialized As Boolean
     Private Shared fileDependencies As Object
-
-    '''<summary>
-    '''Head1 control.
-    '''</summary>
-    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
-
-    '''<summary>
-    '''litHead control.
-    '''</summary>
-    Protected WithEvents litHead As Global.System.Web.UI.WebControls.Literal
-
-    '''<summary>
-    '''Image2 control.
-    '''</summary>
-    Protected WithEvents Image2 As Global.System.Web.UI.WebControls.Image
-
-    '''<summary>
-    '''HeaderLabel control.
-    '''</summary>
-    Protected WithEvents HeaderLabel As Global.System.Web.UI.WebControls.Label
-
-    '''<summary>
-    '''editor control.
-    '''</summary>
-    Protected WithEvents editor As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''CloseButton control.
-    '''</summary>
-    Protected WithEvents CloseButton As Global.System.Web.UI.WebControls.LinkButton
-
-    '''<summary>
-    '''form1 control.
-    '''</summary>
-    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Sub New()
