@@ -5,14 +5,15 @@ Imports System.Net.Http
 Public Class Site
     Implements IDisposable
 
-    Public Const Address As String = "http://127.0.0.1:18080"
+    Private Const Port As String = "18080"
+    Public Const Address As String = "http://127.0.0.1:" & Port
     Private ReadOnly root As String = Path.Combine(Path.GetTempPath(), "viewscript-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly host As Process
 
     Public Sub New()
         Dim start As New ProcessStartInfo("bash", Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../start.sh")))
         start.Environment("SITE") = root
-        start.Environment("PORT") = "18080"
+        start.Environment("PORT") = Port
         host = Process.Start(start)
         Using client As New HttpClient()
             For tries = 1 To 300
