@@ -50,16 +50,13 @@ Public Class admin_powershellscripts_resets_viewscript
 
     Sub PopulateFields()
         Dim dt As DataTable
-        Dim scriptAccount As String = ""
-
-        dt = New DataTable
 
         dt = Script.QueryScripts(Request.QueryString("ScriptID"), False, False, False)
 
         If dt.Rows.Count = 0 Then
             ' Stores the page path and this method's name in session before leaving for the error
             ' page.
-            HttpContext.Current.Session("FunctionCall") = "Page = " & Me.Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString
+            HttpContext.Current.Session("FunctionCall") = "Page = " & Me.Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name
             ' False lets the page carry on instead of ending the request, so execution returns
             ' here and continues through Dispose.
             Response.Redirect("/error/recordnotfound.aspx", False)
