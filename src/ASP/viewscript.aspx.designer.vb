@@ -96,8 +96,7 @@ Public Class admin_powershellscripts_resets_viewscript_aspx
         Dim block As New Telerik.Web.UI.RadCodeBlock()
         RadCodeBlock2 = block
         block.ID = "RadCodeBlock2"
-        Dim script As LiteralControl = BuildWindowScript()
-        DirectCast(block, IParserAccessor).AddParsedSubObject(script)
+        DirectCast(block, IParserAccessor).AddParsedSubObject(BuildWindowScript())
         Return block
     End Function
 
@@ -260,8 +259,7 @@ Public Class admin_powershellscripts_resets_viewscript_aspx
         Dim block As New Telerik.Web.UI.RadCodeBlock()
         RadCodeBlock1 = block
         block.ID = "RadCodeBlock1"
-        Dim script As LiteralControl = BuildEditorScript()
-        DirectCast(block, IParserAccessor).AddParsedSubObject(script)
+        DirectCast(block, IParserAccessor).AddParsedSubObject(BuildEditorScript())
         Return block
     End Function
 
