@@ -8,7 +8,7 @@ Namespace Passwordstate
             Dim dt As New DataTable
             Using conn As New SqliteConnection(ConfigurationManager.ConnectionStrings("Database").ConnectionString)
                 Dim cmd As New SqliteCommand("SELECT Script FROM Scripts WHERE ScriptID = @ScriptID", conn)
-                cmd.Parameters.AddWithValue("@ScriptID", If(ScriptID, ""))
+                cmd.Parameters.AddWithValue("@ScriptID", ScriptID)
                 Dim adapter As New SqliteDataAdapter(cmd)
                 adapter.Fill(dt)
             End Using

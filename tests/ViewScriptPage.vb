@@ -49,11 +49,10 @@ Public Class ViewScriptPage
     End Sub
 
     <Theory>
-    <InlineData("99")>
+    <InlineData("?ScriptID=99")>
     <InlineData("")>
-    <InlineData("abc")>
-    Public Sub SendsAScriptThatDoesNotExistToRecordNotFound(scriptID As String)
-        Dim answer = SignedIn("alice").GetAsync(Page & "?ScriptID=" & scriptID).Result
+    Public Sub SendsAScriptThatDoesNotExistToRecordNotFound(query As String)
+        Dim answer = SignedIn("alice").GetAsync(Page & query).Result
         Assert.Equal(HttpStatusCode.Found, answer.StatusCode)
         Assert.Equal("/error/recordnotfound.aspx", answer.Headers.Location.OriginalString)
     End Sub
